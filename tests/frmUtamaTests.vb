@@ -130,6 +130,51 @@ Public Class frmUtamaTests
     End Sub
 
     <Fact>
+    Public Sub BackupWritesEntriesToFileAndStopsTheQuestion()
+        AddEntry("Backed Up")
+        Dim folder As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "Registry backups")
+        IO.Directory.CreateDirectory(folder)
+        Dim file As String = IO.Path.Combine(folder, "IEMenuMan test.reg")
+        IO.File.Delete(file)
+        Open()
+        frm.sfd.FileName = file
+        Answers("Save registry backup.") = "Save"
+        Answers("Success!") = "OK"
+        frm.mnuBackupRegistry.PerformClick()
+        Dim text As String = IO.File.ReadAllText(file)
+        Assert.Contains("[HKEY_CURRENT_USER\Software\Microsoft\Internet Explorer\MenuExt\Backed Up]", text, StringComparison.OrdinalIgnoreCase)
+        Assert.Contains("@=""C:\\menu\\Backed Up.htm""" & vbCrLf & """Contexts""=dword:0000003f", text)
+        Assert.Contains("\Backed Up\Sub]", text, StringComparison.OrdinalIgnoreCase)
+
+        frm.lstMenus.SelectedIndex = Array.FindIndex(Listed(), Function(s) s.Equals("backed up", StringComparison.OrdinalIgnoreCase))
+        frm.cmdRemove.PerformClick()
+        Assert.Equal({"Save registry backup.", "Success!"}, Seen)
+        Assert.False(Exists("Backed Up"))
+    End Sub
+
+    <Fact>
+    Public Sub RestoreWritesFileBackAndListsIt()
+        AddEntry("Kept")
+        Made.Add("Restored")
+        Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "IEMenuMan restore.reg")
+        IO.File.WriteAllText(file, "Windows Registry Editor Version 5.00" & vbCrLf & vbCrLf &
+            "[HKEY_CURRENT_USER\Software\Microsoft\Internet Explorer\MenuExt\Restored]" & vbCrLf &
+            "@=""C:\\menu\\say \""hi\"".htm""" & vbCrLf & """Contexts""=dword:00000022" & vbCrLf)
+        Open()
+        frm.ofd.FileName = file
+        Answers("Restore registry.") = "Open"
+        Answers("Success!") = "OK"
+        frm.mnuRestoreRegistry.PerformClick()
+        Assert.Equal({"Restore registry.", "Success!"}, Seen)
+        Using k As RegistryKey = Registry.CurrentUser.OpenSubKey(MenuExt & "\Restored")
+            Assert.Equal("C:\menu\say ""hi"".htm", k.GetValue(""))
+            Assert.Equal(&H22, k.GetValue("Contexts"))
+        End Using
+        Assert.Contains("restored", Listed(), StringComparer.OrdinalIgnoreCase)
+        Assert.True(Exists("Kept"))
+    End Sub
+
+    <Fact>
     Public Sub ClosingTheMainWindowEndsTheProgram()
         Answerer = New Timer With {.Interval = 500, .Enabled = True}
         IEMenuMan.My.Application.Run(New String() {})
