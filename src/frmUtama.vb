@@ -3,8 +3,8 @@ Imports Microsoft.Win32
 Public Class frmUtama
 
     ''' <summary>
-    ''' Only ever set to True, by a backup or by turning alerts off. While it is False, every
-    ''' removal asks about a backup first.
+    ''' Set to True by a backup or by turning alerts off, and back to False by turning them on.
+    ''' While it is False, every removal asks about a backup first.
     ''' </summary>
     Dim _isRegBackup As Boolean = False
 
@@ -34,17 +34,19 @@ Public Class frmUtama
                 ' Quotes keep spaces in the key and path intact, and /y overwrites an existing
                 ' file without asking. Example: EXPORT "HKCU\...\MenuExt" "C:\b.reg" /y.
                 Dim args As String = String.Format("EXPORT {0}{1}{0} {0}{2}{0} /y", Chr(34), "HKCU\Software\Microsoft\Internet Explorer\MenuExt", sfd.FileName)
-                Dim _rp As New Process
+                Using _rp As New Process
 
-                With _rp.StartInfo
-                    .Arguments = args
-                    .CreateNoWindow = True
-                    .FileName = "reg.exe"
-                    .WindowStyle = ProcessWindowStyle.Hidden
-                End With
+                    With _rp.StartInfo
+                        .Arguments = args
+                        .CreateNoWindow = True
+                        .FileName = "reg.exe"
+                        .WindowStyle = ProcessWindowStyle.Hidden
+                    End With
 
-                _rp.Start()
-                _rp.WaitForExit(3000)
+                    _rp.Start()
+                    ' A reg.exe that fails, or has not finished after 3 s, is reported as an error.
+                    If Not _rp.WaitForExit(3000) OrElse _rp.ExitCode <> 0 Then Throw New Exception("reg.exe could not complete the export.")
+                End Using
 
                 MsgBox("Registry backup successfull!", MsgBoxStyle.Information, "Success!")
                 _isRegBackup = True
@@ -58,17 +60,19 @@ Public Class frmUtama
         Try
             If ofd.ShowDialog = Windows.Forms.DialogResult.OK Then
                 Dim args As String = String.Format("IMPORT {0}{1}{0}", Chr(34), ofd.FileName)
-                Dim _rp As New Process
+                Using _rp As New Process
 
-                With _rp.StartInfo
-                    .Arguments = args
-                    .CreateNoWindow = True
-                    .FileName = "reg.exe"
-                    .WindowStyle = ProcessWindowStyle.Hidden
-                End With
+                    With _rp.StartInfo
+                        .Arguments = args
+                        .CreateNoWindow = True
+                        .FileName = "reg.exe"
+                        .WindowStyle = ProcessWindowStyle.Hidden
+                    End With
 
-                _rp.Start()
-                _rp.WaitForExit(3000)
+                    _rp.Start()
+                    ' A reg.exe that fails, or has not finished after 3 s, is reported as an error.
+                    If Not _rp.WaitForExit(3000) OrElse _rp.ExitCode <> 0 Then Throw New Exception("reg.exe could not complete the import.")
+                End Using
 
                 MsgBox("Registry restore successfull!", MsgBoxStyle.Information, "Success!")
 
@@ -124,9 +128,11 @@ Public Class frmUtama
 
     Private Sub mnuAlert_Click(sender As System.Object, e As System.EventArgs) Handles mnuAlert.Click
         mnuAlert.Checked = Not mnuAlert.Checked
-        ' Checking the item again does not set the flag back to False.
+        ' Checking the item again brings the backup question back.
         If Not mnuAlert.Checked Then
             _isRegBackup = True
+        Else
+            _isRegBackup = False
         End If
     End Sub
 

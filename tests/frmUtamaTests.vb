@@ -153,6 +153,22 @@ Public Class frmUtamaTests
     End Sub
 
     <Fact>
+    Public Sub FailedBackupReportsErrorAndKeepsTheQuestion()
+        Registry.CurrentUser.DeleteSubKeyTree(MenuExt, False)
+        Open()
+        frm.sfd.FileName = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "IEMenuMan failed.reg")
+        Answers("Save registry backup.") = "Save"
+        Answers("Error!") = "OK"
+        frm.mnuBackupRegistry.PerformClick()
+        AddEntry("Still Asked")
+        frm.mnuRefreshList.PerformClick()
+        frm.lstMenus.SelectedIndex = 0
+        Answers("Registry backup.") = "No"
+        frm.cmdRemove.PerformClick()
+        Assert.Equal({"Can't get menu items.", "Save registry backup.", "Error!", "Registry backup."}, Seen)
+    End Sub
+
+    <Fact>
     Public Sub RestoreWritesFileBackAndListsIt()
         AddEntry("Kept")
         Made.Add("Restored")
