@@ -84,7 +84,7 @@ Public Class frmUtama
         End Try
     End Sub
 
-    Private Sub Form1_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmUtama_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         RefreshList()
     End Sub
 
