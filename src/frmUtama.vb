@@ -33,7 +33,7 @@ Public Class frmUtama
             If sfd.ShowDialog = Windows.Forms.DialogResult.OK Then
                 ' Quotes keep spaces in the key and path intact, and /y overwrites an existing
                 ' file without asking. Example: EXPORT "HKCU\...\MenuExt" "C:\b.reg" /y.
-                Dim args As String = String.Format("EXPORT {0}{1}{0} {0}{2}{0} /y", Chr(34), "HKCU\Software\Microsoft\Internet Explorer\MenuExt", sfd.FileName)
+                Dim args As String = String.Format("EXPORT {0}{1}{0} {0}{2}{0} /y", ControlChars.Quote, "HKCU\Software\Microsoft\Internet Explorer\MenuExt", sfd.FileName)
                 Using _rp As New Process
 
                     With _rp.StartInfo
@@ -59,7 +59,7 @@ Public Class frmUtama
     Private Sub mnuRestoreRegistry_Click(sender As System.Object, e As System.EventArgs) Handles mnuRestoreRegistry.Click
         Try
             If ofd.ShowDialog = Windows.Forms.DialogResult.OK Then
-                Dim args As String = String.Format("IMPORT {0}{1}{0}", Chr(34), ofd.FileName)
+                Dim args As String = String.Format("IMPORT {0}{1}{0}", ControlChars.Quote, ofd.FileName)
                 Using _rp As New Process
 
                     With _rp.StartInfo
